@@ -342,4 +342,15 @@ Namespace PrintRelayService
             Me.Body = Body
         End Sub
     End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.Runtime.Serialization.DataContractAttribute()>  _
+    Public Class HelloWorldRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+    End Class
 End Namespace
